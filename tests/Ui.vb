@@ -1,0 +1,37 @@
+' Shared by the tests: the form on a copy of the sample, and a timer that answers its dialogs.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Ui
+    ''' <summary>Opens the form on a fresh copy of the sample, so its outputs stay out of the checkout.</summary>
+    Function OpenSample() As TriangleMesh.Form1
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())
+        FileIO.FileSystem.CopyDirectory(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../八斗子離岸堤"), dir)
+        Dim f As New TriangleMesh.Form1()
+        f.Show()
+        f.Fname.Text = dir & "/八斗子離岸堤.jpg"
+        f.Map.Text = dir & "/八斗子"
+        Return f
+    End Function
+
+    ''' <summary>Clicks b and answers the dialogs it opens in turn: the text for an InputBox,
+    ''' "Yes" or "No" for a MsgBox.</summary>
+    Sub Press(b As Button, ParamArray replies() As String)
+        Dim left As New Queue(Of String)(replies)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                For Each d As Form In Application.OpenForms
+                    If TypeOf d Is TriangleMesh.Form1 OrElse left.Count = 0 Then Continue For
+                    Dim reply As String = left.Dequeue()
+                    Dim box = d.Controls.OfType(Of TextBox).FirstOrDefault()
+                    If box IsNot Nothing Then box.Text = reply : reply = "OK"
+                    d.Controls.OfType(Of Button).First(Function(c) c.Text = reply).PerformClick()
+                    Exit Sub
+                Next
+            End Sub
+        t.Start()
+        b.PerformClick()
+        t.Dispose()
+        Assert.Empty(left)
+    End Sub
+End Module
