@@ -168,7 +168,7 @@ L1: boundtotalN = outerboundN + innboundtotalN
 
         NELM = 1
         VV(NELM, 1) = v1 : VV(NELM, 2) = v2 : VV(NELM, 3) = v3
-        AD(NELM, 1) = 0 : AD(NELM, 2) = 0 : AD(NELM, 3) = 0
+        AD(NELM, 1) = 0 : AD(NELM, 2) = 0 : AD(NELM, 3) = 0 : areaNo(NELM) = 1
         ' These corners enclose the unit square: the left edge crosses x=0 at about y=1.63.
         x(v1) = -1.23 : y(v1) = -0.5
         x(v2) = 2.23 : y(v2) = -0.5
@@ -299,7 +299,7 @@ L1: boundtotalN = outerboundN + innboundtotalN
         tb_command1.Text = "完成超級三角形"
 
 
-        jz = 0
+        jz = areaNo(1)
         nq = outerboundN
         For jj = 1 To outerboundN
             list(jj) = outerboundNo(jj)
@@ -384,7 +384,7 @@ L15:    For ii = 1 To totalN + 3 : adres(ii) = 0 : Next
     End Sub
 
     Private Sub BoundaryGen(jz As Integer, np As Integer)
-        inp = 0
+        inp = NODE
         For i As Integer = 1 To totalN + 3
             adres(i) = 0
         Next

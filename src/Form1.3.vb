@@ -214,7 +214,7 @@ Partial Public Class Form1
 
             Pick()
 
-            Subdiv(npa, nsra, iena, jeea)
+            Subdiv(npa, nsra, ien, jee)
             nta = nte
 
             For i = 1 To nta
@@ -224,7 +224,7 @@ Partial Public Class Form1
                 Next
             Next
 
-            Subdiv(npb, nsrb, ienb, jeeb)
+            Subdiv(npb, nsrb, ien, jee)
             ntb = nte
             For i = 1 To ntb
                 For j = 1 To 3

@@ -181,7 +181,7 @@ Partial Public Class Form1
     Private Function Neibor(ByVal m As Integer, jl As Integer) As Integer
 
 
-        Dim inb As Integer
+        Dim inb, i As Integer
         inb = -1
         For i = 1 To jnb(m)
             If nei(m, i) = jl Then
@@ -212,6 +212,7 @@ Partial Public Class Form1
 
     End Sub
     Private Sub Decr(ByVal m As Integer, ByVal jl As Integer)
+        Dim i As Integer
 
         If m <= totalN Then
             inb = Neibor(m, jl)
@@ -268,7 +269,7 @@ Partial Public Class Form1
     End Function
 
     Private Function Vert(ByVal jl As Integer, ByVal kp As Integer) As Integer
-        Dim lv As Integer
+        Dim lv, i As Integer
         lv = -1
         For i = 1 To 3
             If VV(jl, i) = kp Then
