@@ -156,13 +156,13 @@ Partial Public Class Form1
         yr_a = yc - (j - 1) * dy
         tx = xr_a / dx
         ty = yr_a / dy
-        If xr_a >= 0 Then r1 = Depth(i, j) + tx * (Depth(i, j + 1) - Depth(i, j))
-        If xr_a < 0 Then r1 = Depth(i, j - 1) + tx * (Depth(i, j) - Depth(i, j - 1))
-        If yr_a >= 0 Then r2 = Depth(i + 1, j) + tx * (Depth(i + 1, j + 1) - Depth(i + 1, j))
+        If xr_a >= 0 Then r1 = Depth(i, j) + ty * (Depth(i, j + 1) - Depth(i, j))
+        If xr_a < 0 Then r1 = Depth(i, j - 1) + ty * (Depth(i, j) - Depth(i, j - 1))
+        If yr_a >= 0 Then r2 = Depth(i + 1, j) + ty * (Depth(i + 1, j + 1) - Depth(i + 1, j))
         If yr_a < 0 Then r2 = Depth(i, j) + tx * (Depth(i + 1, j) - Depth(i, j))
-        ' The result blends r1 and r2 by ty. For example, r1 = 10, r2 = 14 and ty = 0.25 give 11.
+        ' The result blends r1 and r2 by tx. For example, r1 = 10, r2 = 14 and tx = 0.25 give 11.
         ' Format rounds the value to two decimals before it is stored back as a number.
-        depth_xy = Format(r1 + ty * (r2 - r1), "###.##")
+        depth_xy = Format(r1 + tx * (r2 - r1), "###.##")
         brush.Color = Color.Red
         myfont = New Font("Century", 10, FontStyle.Italic)
         g.DrawString(depth_xy, myfont, brush, xc, yc)
