@@ -10,9 +10,7 @@ Public Class DepthTests
     ' The sample's depth is the plane z = 2 + 0.02x + 0.04y, which a bilinear cell gives exactly.
     <Fact>
     Public Sub ClickShowsPlaneDepthAndRightClickSkipsOne()
-        Using f = OpenSample()
-            Press(f.Bt_SurfaceOrBed, "1")
-            f.Eenter.PerformClick()
+        Using f = OpenEntered()
             f.Any.PerformClick()
             MouseDown(f, MouseButtons.Left, 152, 55)
             Assert.Equal({"152", "55", "7.24"}, {f.tb_x.Text, f.tb_y.Text, f.tb_z.Text})

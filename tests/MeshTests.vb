@@ -24,12 +24,7 @@ Public Class MeshTests
 
     <Fact>
     Public Sub MeshButtonsSaveValidMesh()
-        Using f = OpenSample()
-            Press(f.Bt_SurfaceOrBed, "1")
-            f.Eenter.PerformClick()
-            f.Trimesh_Boundary.PerformClick()
-            f.RemoveOut.PerformClick()
-            f.TriSave.PerformClick()
+        Using f = OpenMeshed()
             Assert.Equal("三角形元素存檔", f.tb_command1.Text)
 
             Dim rows = IO.File.ReadAllLines(f.Map.Text & ".TriDATA_surface").Select(Function(l) l.Split(","c)).ToArray()

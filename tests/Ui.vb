@@ -13,6 +13,31 @@ Module Ui
         Return f
     End Function
 
+    ''' <summary>The sample after 選 定 answered 1 and 確 認.</summary>
+    Function OpenEntered() As TriangleMesh.Form1
+        Dim f = OpenSample()
+        Press(f.Bt_SurfaceOrBed, "1")
+        f.Eenter.PerformClick()
+        Return f
+    End Function
+
+    ''' <summary>The sample after 確 認 and the mesh buttons 1, 2 and 3.</summary>
+    Function OpenMeshed() As TriangleMesh.Form1
+        Dim f = OpenEntered()
+        f.Trimesh_Boundary.PerformClick()
+        f.RemoveOut.PerformClick()
+        f.TriSave.PerformClick()
+        Return f
+    End Function
+
+    ''' <summary>Points the form's drawing at a bitmap, to read back what it draws.</summary>
+    Function Canvas(f As TriangleMesh.Form1) As Bitmap
+        Dim bmp As New Bitmap(450, 320)
+        f.g = Graphics.FromImage(bmp)
+        f.g.Clear(Color.White)
+        Return bmp
+    End Function
+
     ''' <summary>Clicks b and answers the dialogs it opens in turn: the text for an InputBox,
     ''' "Yes" or "No" for a MsgBox.</summary>
     Sub Press(b As Button, ParamArray replies() As String)
