@@ -400,7 +400,7 @@ L15:    For ii = 1 To totalN + 3 : adres(ii) = 0 : Next
         If NODE < js Then
             inp += 1 : NODE = inp : Delaunay(jz, js)
         End If
-        For i As Integer = 1 To np - 1
+        For i As Integer = 1 To np
             p = list(i Mod np + 1)
             q = list(i)
             If p > NODE Then

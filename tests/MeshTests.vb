@@ -26,40 +26,57 @@ Public Class MeshTests
     Public Sub MeshButtonsSaveValidMesh()
         Using f = OpenMeshed()
             Assert.Equal("三角形元素存檔", f.tb_command1.Text)
-
-            Dim rows = IO.File.ReadAllLines(f.Map.Text & ".TriDATA_surface").Select(Function(l) l.Split(","c)).ToArray()
-            Dim tagged = Function(tag As String) rows.Where(Function(r) r.Last() = tag).ToArray()
-            Dim pts = tagged("XYZ-Real").Select(Function(r) {Val(r(0)), Val(r(1))}).ToArray()
-            Dim tris = tagged("VV").Select(Function(r) {CInt(r(0)), CInt(r(1)), CInt(r(2))}).ToArray()
-            Dim kept = Enumerable.Range(0, tris.Length).Where(Function(t) tris(t).All(Function(n) n <> 0)).ToArray()
-            Dim water = Enumerable.Range(1, 3).Select(Function(i) IO.File.ReadAllLines(f.Map.Text & "_" & i & ".layout").
-                Select(Function(l) {Val(l.Split(","c)(0)), Val(l.Split(","c)(1))}).ToArray()).ToArray()
-            Assert.NotEmpty(kept)
-
-            ' Each directed edge a-b names the one kept triangle that holds it.
-            Dim owner As New Dictionary(Of Tuple(Of Integer, Integer), Integer)
-            For Each t In kept
-                Dim c = tris(t).Select(Function(n) pts(n - 1)).ToArray()
-                Assert.True(Cross(c(0), c(1), c(2)) > 0, "triangle " & (t + 1) & " is not anticlockwise")
-                Dim centroid = {(c(0)(0) + c(1)(0) + c(2)(0)) / 3, (c(0)(1) + c(1)(1) + c(2)(1)) / 3}
-                Assert.True(Inside(water(0), centroid) AndAlso Not Inside(water(1), centroid) AndAlso Not Inside(water(2), centroid),
-                            "triangle " & (t + 1) & " lies outside the water")
-                For k = 0 To 2
-                    Dim e = Tuple.Create(tris(t)(k), tris(t)((k + 1) Mod 3))
-                    Assert.False(owner.ContainsKey(e), "edge " & e.ToString() & " is in more than two triangles")
-                    owner.Add(e, t)
-                Next
-            Next
-            For Each e In owner
-                Dim other As Integer
-                If Not owner.TryGetValue(Tuple.Create(e.Key.Item2, e.Key.Item1), other) Then Continue For
-                Dim opposite = tris(other).First(Function(n) n <> e.Key.Item1 AndAlso n <> e.Key.Item2)
-                Assert.False(InCircle(pts(tris(e.Value)(0) - 1), pts(tris(e.Value)(1) - 1), pts(tris(e.Value)(2) - 1), pts(opposite - 1)),
-                             "edge " & e.Key.ToString() & " is not Delaunay")
-            Next
-            For Each r In tagged("NEI")
-                Assert.Contains(CInt(r(1)), tris(CInt(r(0)) - 1))
-            Next
+            AssertValidMesh(f)
         End Using
+    End Sub
+
+    ' Listed from its last node, the thin breakwater closes with the edge (120,265)-(80,265), which
+    ' the outer boundary node (100,275) and the breakwater's far side keep from being Delaunay.
+    <Fact>
+    Public Sub MeshClosesBoundaryWhoseLastEdgeNeedsRecovery()
+        Using f = OpenMeshed(Sub(map)
+                                 Dim lines = IO.File.ReadAllLines(map & ".totalNode_surface").ToList()
+                                 lines.Insert(236, lines(249)) : lines.RemoveAt(250)
+                                 IO.File.WriteAllLines(map & ".totalNode_surface", lines)
+                             End Sub)
+            AssertValidMesh(f)
+        End Using
+    End Sub
+
+    ''' <summary>Checks the saved TriDATA_surface: a valid Delaunay mesh of the sample's water.</summary>
+    Private Shared Sub AssertValidMesh(f As TriangleMesh.Form1)
+        Dim rows = IO.File.ReadAllLines(f.Map.Text & ".TriDATA_surface").Select(Function(l) l.Split(","c)).ToArray()
+        Dim tagged = Function(tag As String) rows.Where(Function(r) r.Last() = tag).ToArray()
+        Dim pts = tagged("XYZ-Real").Select(Function(r) {Val(r(0)), Val(r(1))}).ToArray()
+        Dim tris = tagged("VV").Select(Function(r) {CInt(r(0)), CInt(r(1)), CInt(r(2))}).ToArray()
+        Dim kept = Enumerable.Range(0, tris.Length).Where(Function(t) tris(t).All(Function(n) n <> 0)).ToArray()
+        Dim water = Enumerable.Range(1, 3).Select(Function(i) IO.File.ReadAllLines(f.Map.Text & "_" & i & ".layout").
+            Select(Function(l) {Val(l.Split(","c)(0)), Val(l.Split(","c)(1))}).ToArray()).ToArray()
+        Assert.NotEmpty(kept)
+
+        ' Each directed edge a-b names the one kept triangle that holds it.
+        Dim owner As New Dictionary(Of Tuple(Of Integer, Integer), Integer)
+        For Each t In kept
+            Dim c = tris(t).Select(Function(n) pts(n - 1)).ToArray()
+            Assert.True(Cross(c(0), c(1), c(2)) > 0, "triangle " & (t + 1) & " is not anticlockwise")
+            Dim centroid = {(c(0)(0) + c(1)(0) + c(2)(0)) / 3, (c(0)(1) + c(1)(1) + c(2)(1)) / 3}
+            Assert.True(Inside(water(0), centroid) AndAlso Not Inside(water(1), centroid) AndAlso Not Inside(water(2), centroid),
+                        "triangle " & (t + 1) & " lies outside the water")
+            For k = 0 To 2
+                Dim e = Tuple.Create(tris(t)(k), tris(t)((k + 1) Mod 3))
+                Assert.False(owner.ContainsKey(e), "edge " & e.ToString() & " is in more than two triangles")
+                owner.Add(e, t)
+            Next
+        Next
+        For Each e In owner
+            Dim other As Integer
+            If Not owner.TryGetValue(Tuple.Create(e.Key.Item2, e.Key.Item1), other) Then Continue For
+            Dim opposite = tris(other).First(Function(n) n <> e.Key.Item1 AndAlso n <> e.Key.Item2)
+            Assert.False(InCircle(pts(tris(e.Value)(0) - 1), pts(tris(e.Value)(1) - 1), pts(tris(e.Value)(2) - 1), pts(opposite - 1)),
+                         "edge " & e.Key.ToString() & " is not Delaunay")
+        Next
+        For Each r In tagged("NEI")
+            Assert.Contains(CInt(r(1)), tris(CInt(r(0)) - 1))
+        Next
     End Sub
 End Class

@@ -13,17 +13,18 @@ Module Ui
         Return f
     End Function
 
-    ''' <summary>The sample after 選 定 answered 1 and 確 認.</summary>
-    Function OpenEntered() As TriangleMesh.Form1
+    ''' <summary>The sample, first changed by edit (given MAP) where there is one, after 選 定 answered 1 and 確 認.</summary>
+    Function OpenEntered(Optional edit As Action(Of String) = Nothing) As TriangleMesh.Form1
         Dim f = OpenSample()
+        If edit IsNot Nothing Then edit(f.Map.Text)
         Press(f.Bt_SurfaceOrBed, "1")
         f.Eenter.PerformClick()
         Return f
     End Function
 
-    ''' <summary>The sample after 確 認 and the mesh buttons 1, 2 and 3.</summary>
-    Function OpenMeshed() As TriangleMesh.Form1
-        Dim f = OpenEntered()
+    ''' <summary>The sample, changed by edit, after 確 認 and the mesh buttons 1, 2 and 3.</summary>
+    Function OpenMeshed(Optional edit As Action(Of String) = Nothing) As TriangleMesh.Form1
+        Dim f = OpenEntered(edit)
         f.Trimesh_Boundary.PerformClick()
         f.RemoveOut.PerformClick()
         f.TriSave.PerformClick()
