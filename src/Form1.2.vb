@@ -189,6 +189,7 @@ L1: boundtotalN = outerboundN + innboundtotalN
         If areaNo(it) <> jz Then
             tb_command1.Text = "發生錯誤中止執行Delaunay  areaNo(it) <> jz"
             Me.Close()
+            Exit Sub
         End If
         ia = AD(it, 1) : ib = AD(it, 2) : ic = AD(it, 3)
         v1 = VV(it, 1) : v2 = VV(it, 2) : v3 = VV(it, 3)
@@ -305,6 +306,8 @@ L1: boundtotalN = outerboundN + innboundtotalN
             list(jj) = outerboundNo(jj)
         Next
         BoundaryGen(jz, nq)
+        ' A routine that failed has closed the form, and the mesh is no longer fit to work on.
+        If IsDisposed Then Exit Sub
         tb_command1.Text = "完成外領域邊界"
         ' mp's sign gives the direction the triangle's vertices run through the boundary
         ' numbering. Positions 1,2,3 give (1)(1)(-2)=-2, while 1,3,2 give (2)(-1)(-1)=2. Only
@@ -333,6 +336,7 @@ L1: boundtotalN = outerboundN + innboundtotalN
             jz = areaNo(it)
             str = CStr(m)
             BoundaryGen(jz, nq)
+            If IsDisposed Then Exit Sub
             tb_command1.Text = "完成內領域邊界"
 
             For kk = 1 To NELM
@@ -360,6 +364,7 @@ L13:
             it = Locate(xa, ya)
             jz = areaNo(it)
             Delaunay(jz, NODE)
+            If IsDisposed Then Exit Sub
         Next
         tb_command1.Text = "完成綱格點"
 
@@ -370,6 +375,7 @@ L14:    If pointN = 0 Then GoTo L15
             it = Locate(xa, ya)
             jz = areaNo(it)
             Delaunay(jz, NODE)
+            If IsDisposed Then Exit Sub
         Next
         tb_command1.Text = "完成加強點"
 ' Clearing adres stops any edge from being treated as a boundary edge after this point.
@@ -401,6 +407,8 @@ L15:    For ii = 1 To totalN + 3 : adres(ii) = 0 : Next
             inp += 1 : NODE = inp : Delaunay(jz, js)
         End If
         For i As Integer = 1 To np
+            ' A routine that failed has closed the form, so the boundary is not built further.
+            If IsDisposed Then Exit Sub
             p = list(i Mod np + 1)
             q = list(i)
             If p > NODE Then
@@ -416,6 +424,7 @@ L15:    For ii = 1 To totalN + 3 : adres(ii) = 0 : Next
             Next j
 
             Call Search()
+            If IsDisposed Then Exit Sub
             Call Polygon()
 L12:
         Next i

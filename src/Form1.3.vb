@@ -67,6 +67,7 @@ Partial Public Class Form1
             ' blocked edge.
             tb_command1.Text = "發生錯誤中止執行Search"
             Me.Close()
+            Exit Sub
         End If
 
         ' The stack works as a first-in first-out queue: the head is taken and the rest shifted
@@ -138,6 +139,7 @@ Partial Public Class Form1
         If (min = NT21 + 1) Then
             tb_command1.Text = "發生錯誤中止執行Search"
             Me.Close()
+            Exit Sub
         End If
 
         jelm = kelm
@@ -213,6 +215,7 @@ Partial Public Class Form1
             Next
 
             Pick()
+            If IsDisposed Then Exit Sub
 
             Subdiv(npa, nsra, ien, jee)
             nta = nte
@@ -239,6 +242,7 @@ Partial Public Class Form1
                 ' onward, and the ntb after them.
                 tb_command1.Text = "發生錯誤中止執行Polygon"
                 Me.Close()
+                Exit Sub
             End If
             ' ++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
 
@@ -474,6 +478,7 @@ Lawson:
             If (lte < ncount) Then
                 tb_command1.Text = "發生錯誤中止執行Lawson"
                 Me.Close()
+                Exit Sub
             End If
 
             il = jstack(topstack)

@@ -34,14 +34,33 @@ Public Class MeshTests
     ' the outer boundary node (100,275) and the breakwater's far side keep from being Delaunay.
     <Fact>
     Public Sub MeshClosesBoundaryWhoseLastEdgeNeedsRecovery()
-        Using f = OpenMeshed(Sub(map)
-                                 Dim lines = IO.File.ReadAllLines(map & ".totalNode_surface").ToList()
-                                 lines.Insert(236, lines(249)) : lines.RemoveAt(250)
-                                 IO.File.WriteAllLines(map & ".totalNode_surface", lines)
-                             End Sub)
+        Using f = OpenMeshed(EditNodes(Sub(lines)
+                                           lines.Insert(236, lines(249))
+                                           lines.RemoveAt(250)
+                                       End Sub))
             AssertValidMesh(f)
         End Using
     End Sub
+
+    ' With a corner of the block breakwater inside the thin one, that boundary cannot be built:
+    ' the form closes with the error, and the mesh is not built on.
+    <Fact>
+    Public Sub MeshStopsAtBoundaryThatCannotBeBuilt()
+        Using f = OpenEntered(EditNodes(Sub(lines) lines(251) = "125,261,13.94"))
+            f.Trimesh_Boundary.PerformClick()
+            Assert.True(f.IsDisposed)
+            Assert.Equal("發生錯誤中止執行Search", f.tb_command1.Text)
+        End Using
+    End Sub
+
+    ''' <summary>Changes the sample's MAP.totalNode_surface, where node n's x,y,z is line 185 + n from 0.</summary>
+    Private Shared Function EditNodes(change As Action(Of List(Of String))) As Action(Of String)
+        Return Sub(map)
+                   Dim lines = IO.File.ReadAllLines(map & ".totalNode_surface").ToList()
+                   change(lines)
+                   IO.File.WriteAllLines(map & ".totalNode_surface", lines)
+               End Sub
+    End Function
 
     ''' <summary>Checks the saved TriDATA_surface: a valid Delaunay mesh of the sample's water.</summary>
     Private Shared Sub AssertValidMesh(f As TriangleMesh.Form1)
