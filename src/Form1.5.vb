@@ -366,7 +366,7 @@ Partial Public Class Form1
                     ppx = x_innBound(i, dki)
                     ppy = y_innBound(i, dki)
                     g.FillEllipse(brush, ppx, ppy, dot, dot)
-                    If plotYN = 1 Then g.DrawString(i, myfont, brush, ppx, ppy)
+                    If plotYN = 1 Then g.DrawString(innerboundNo(i, dki), myfont, brush, ppx, ppy)
                 Next
             Next
         End If

@@ -39,6 +39,17 @@ Public Class DrawTests
             AssertPixels(bmp, Color.Blue, 27, 27, 82, 259)
             AssertPixels(bmp, Color.Brown, 52, 52)
             AssertPixels(bmp, Color.Green, 62, 232)
+
+            ' Numbered, the thin breakwater's first node (80,257) is labelled 51, its node number.
+            bmp = Canvas(f)
+            Press(f.Node_plot, "1")
+            Dim label As New Bitmap(bmp.Width, bmp.Height)
+            Graphics.FromImage(label).DrawString("51", f.myfont, Brushes.Blue, 80, 257)
+            ' Where the label's ink is dense, the plot is at least half blue.
+            Dim ink = From x In Enumerable.Range(80, 40) From y In Enumerable.Range(257, 20)
+                      Where label.GetPixel(x, y).A > 191 Select bmp.GetPixel(x, y)
+            Assert.NotEmpty(ink)
+            Assert.All(ink, Sub(c) Assert.True(c.B = 255 AndAlso c.R < 128))
         End Using
     End Sub
 
