@@ -85,10 +85,9 @@ Partial Public Class Form1
         For i = 1 To NODE
             str = LineInput(4)
             substr = Split(str, ",")
-            ' CInt rounds coordinates and depths to whole numbers.
-            x(i) = CInt(substr(0))
-            y(i) = CInt(substr(1))
-            z(i) = CInt(substr(2))
+            x(i) = Val(substr(0))
+            y(i) = Val(substr(1))
+            z(i) = Val(substr(2))
             fix(i) = substr(3)
         Next i
 

@@ -62,6 +62,8 @@ Public Class DrawTests
             AssertPixels(bmp, Color.Gray, 200, 257, 45, 25)
             AssertPixels(bmp, Color.White, 200, 265)
             Assert.Equal("三角形元素網格繪製", f.tb_command1.Text)
+            ' The point node 170 is read back from the saved mesh as it was written.
+            Assert.Equal({60.5, 230.5, 12.43}, {f.x(170), f.y(170), f.z(170)})
         End Using
     End Sub
 
