@@ -7,6 +7,7 @@ Partial Public Class Form1
     Private Sub MapPlot_Click(sender As Object, e As EventArgs) Handles Plot.Click
         ' ***** 輸入檔名
         FileName = Fname.Text
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
         PictureBox1.Image = Image.FromFile(FileName)
         ' ***** 顯示比例
         Mapname = Map.Text
