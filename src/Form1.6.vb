@@ -153,6 +153,8 @@ Partial Public Class Form1
         '------- (xc.yc)處於第(i,j)方格 -------
         i = xc \ dx + 1  '------- x(i)<=xc -------
         j = yc \ dy + 1  '------- y(j)<=yc -------
+        ' Right of or below the grid there is no cell (i,j)-(i+1,j+1) to interpolate in.
+        If i >= Nx Or j >= Ny Then Exit Sub
         xr_a = xc - (i - 1) * dx
         yr_a = yc - (j - 1) * dy
         tx = xr_a / dx

@@ -20,6 +20,9 @@ Public Class DepthTests
             Assert.Equal({"152", "55", "7.24"}, {f.tb_x.Text, f.tb_y.Text, f.tb_z.Text})
             MouseDown(f, MouseButtons.Left, 232, 175)
             Assert.Equal({"232", "175", "13.64"}, {f.tb_x.Text, f.tb_y.Text, f.tb_z.Text})
+            ' Right of the grid there is no cell to interpolate in, and the boxes keep the last depth.
+            MouseDown(f, MouseButtons.Left, 420, 100)
+            Assert.Equal({"232", "175", "13.64"}, {f.tb_x.Text, f.tb_y.Text, f.tb_z.Text})
         End Using
     End Sub
 End Class
