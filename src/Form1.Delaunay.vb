@@ -105,9 +105,8 @@ L1: boundtotalN = outerboundN + innboundtotalN
     Private Sub Bt_SurfaceOrBed_Click(sender As Object, e As EventArgs) Handles Bt_SurfaceOrBed.Click
         str = InputBox("平面為自由水面或海底面", "自由水面：1 ，海底面：2")
         If str = "" Or Len(Trim(str)) = 0 Then
-            ' 4+32 asks a Yes/No question and 6 is Yes. Answering No continues, Val gives 0, and
-            ' neither mode is chosen.
-            If MsgBox("未輸入資料，是否結束？", 4 + 32, "結束詢問") = 6 Then Exit Sub
+            ' Answering No continues, Val gives 0, and neither mode is chosen.
+            If MsgBox("未輸入資料，是否結束？", vbYesNo + vbQuestion, "結束詢問") = vbYes Then Exit Sub
         End If
         SurfaceOrBed = Val(str)
         If SurfaceOrBed = 1 Then tb_command1.Text = "選定自由水面"

@@ -92,7 +92,7 @@ Partial Public Class Form1
     ''' Field initializers run in declaration order, so pi must stay above pi2. If pi were moved
     ''' below it, pi2 would be computed from zero and stay zero.
     ''' </summary>
-    Public pi As Double = 3.1415926535897931
+    Public pi As Double = Math.PI
     Public pi2 As Double = pi * 2
     Public xmin, xmax, ymin, ymax, rax, ray, dmax, pxx, pyy, gx, gy, ar, zp, cgrax, cgray, area1, area2, range As Double
     Public px1, py1, px2, py2, px3, py3, px4, py4, tmp2, ppz As Double
