@@ -10,9 +10,8 @@ Partial Public Class Form1
 
 
     Private Sub Eenter_Click(sender As Object, e As EventArgs) Handles Eenter.Click
-        Dim fnameCAD As String = Fname.Text
         If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
-        PictureBox1.Image = Image.FromFile(fnameCAD)
+        PictureBox1.Image = Image.FromFile(Fname.Text)
         Mapname = Map.Text
         Dirname = Folder.Text
 
