@@ -423,7 +423,7 @@ Partial Public Class Form1
             pen.Color = Color.Gray
             For i = 1 To layoutline
                 str = i
-                fname6 = MapName & "_" & str & ".layout"
+                fname6 = Mapname & "_" & str & ".layout"
                 FileOpen(2, fname6, OpenMode.Input)
                 ' layout_dki(i) sets how many lines are read; a file with fewer lines stops
                 ' LineInput at end of file.
@@ -454,7 +454,7 @@ Partial Public Class Form1
             pen.Color = Color.LightGreen
             For i = 1 To contourline
                 str = i
-                fname8 = MapName & "_" & str & ".contour"
+                fname8 = Mapname & "_" & str & ".contour"
                 FileOpen(2, fname8, OpenMode.Input)
                 For dki = 1 To contour_dki(i)
                     str = LineInput(2)
