@@ -55,9 +55,9 @@ Partial Public Class Form1
         substr = Split(str, ",")
         Ny = Val(substr(0))
 
-        ' Ny must be at least 2. Example: crty 600, Ny 21 gives dy 30; with x_length/y_length 1.5,
-        ' dx is 45, Nx = 600... rather 900 \ 45 + 1 = 21 for crtx 900, and dx is then reset to 900
-        ' / 20 = 45 so the columns span crtx exactly.
+        ' Ny must be at least 2. Example: crty 600 and Ny 21 give dy 30; with x_length/y_length
+        ' 1.5, dx is 45, crtx 900 gives Nx = 900 \ 45 + 1 = 21, and dx is then reset to 900 / 20
+        ' = 45 so the columns span crtx exactly.
         dy = crty / (Ny - 1)
         dx = dy * (x_length / y_length)
         Nx = crtx \ Round(dx) + 1
@@ -162,7 +162,6 @@ Partial Public Class Form1
         End If
         FileClose(2)
         '---------------- 讀取全部外邊界座標值 ----------------
-        ' 譯寓註解: 讀取全部外邊界座標值 -----------------------------------
 
         If SurfaceOrBed = 1 Then
             fname2 = Mapname & ".outerBound_surface"
@@ -182,7 +181,6 @@ Partial Public Class Form1
         FileClose(2)
 
         '---------------------- 讀取外邊界編號-----------------------
-        ' 譯寓註解: 讀取外邊界編號 -----------------------------------
 
         If SurfaceOrBed = 1 Then
             fname2 = Mapname & ".outerBound_No_surface"
@@ -202,7 +200,6 @@ Partial Public Class Form1
         FileClose(2)
 
         '---------------------- 讀取全部內邊界座標值-----------------------
-        ' 譯寓註解: 讀取全部內邊界座標值 ----------------------
         If nin <> 0 Then
             For i = 1 To nin
                 str = i
@@ -225,7 +222,6 @@ Partial Public Class Form1
         End If
 
         '---------------------- 讀取內邊界編號-----------------------
-        ' 譯寓註解: 讀取內邊界編號 -----------------------
         If nin <> 0 Then
             For i = 1 To nin
                 str = i
@@ -247,7 +243,6 @@ Partial Public Class Form1
         End If
 
         '---------------- 讀取全部內部節點座標值 ----------------
-        ' 譯寓註解: 讀取全部內部節點座標值 -----------------------------------
         If SurfaceOrBed = 1 Then
             fname2 = Mapname & ".innerNode_surface"
         End If
@@ -265,7 +260,7 @@ Partial Public Class Form1
         Next
         FileClose(2)
 
-        ' 譯寓註解: 讀取內部節點編號 -----------------------------------
+        '---------------- 讀取內部節點編號 ----------------
         If SurfaceOrBed = 1 Then
             fname2 = Mapname & ".innerNode_No_surface"
         End If
@@ -283,7 +278,6 @@ Partial Public Class Form1
         FileClose(2)
 
         '---------------- 讀取內部點座標 ----------------
-        ' 譯寓註解: 讀取內部點座標 -----------------------------------
         If pointN <> 0 Then
             If SurfaceOrBed = 1 Then
                 fname2 = Mapname & ".innerPoint_surface"
@@ -306,7 +300,6 @@ Partial Public Class Form1
             Next
             FileClose(2)
             '---------------- 讀取內部點編號 ----------------
-            ' 譯寓註解: 讀取內部點編號 -----------------------------------
             If SurfaceOrBed = 1 Then
                 fname3 = Mapname & ".innerPoint_No_surface"
             End If
@@ -347,7 +340,6 @@ Partial Public Class Form1
         If plotYN = 0 Then dot = 5
 
         '---------------- 繪出外邊界節點 ----------------
-        ' 譯寓註解: 繪出外邊界節點 -----------------------------------
         brush.Color = Color.Blue
         For i = 1 To outerboundN
             ' Coordinates are taken as pixel positions; assigning the Double to an Integer rounds
@@ -359,7 +351,6 @@ Partial Public Class Form1
         Next
 
         '---------------- 繪出堤內邊界節點 ----------------
-        ' 譯寓註解: 繪出堤內邊界節點 -----------------------------------
         If nin <> 0 Then
             For i = 1 To nin
                 For dki = 1 To quaydepth_dki(i + 1)
@@ -372,7 +363,6 @@ Partial Public Class Form1
         End If
 
         '---------------- 繪出內部節點 ----------------
-        ' 譯寓註解: 繪出內部節點 -----------------------------------
         If innerNodeN <> 0 Then
             ' Inner node labels add boundtotalN so their numbers continue after the boundary
             ' nodes, the same order used in x, y, z.
@@ -387,7 +377,6 @@ Partial Public Class Form1
         End If
 
         '---------------- 繪出內部點 ----------------
-        ' 譯寓註解: 繪出內部點 -----------------------------------
         If pointN <> 0 Then
             tmp = outerboundN + innboundtotalN + innerNodeN
             brush.Color = Color.Green
